@@ -216,6 +216,14 @@ Module ftPhotometer
 
     End Function
 
+    Public Function FindFolder(ByVal Title As String) As String
+        Using FolderDialog As New FolderBrowserDialog
+            FolderDialog.Description = Title
+            If FolderDialog.ShowDialog() = DialogResult.OK Then Return FolderDialog.SelectedPath
+        End Using
+        Return ""
+    End Function
+
     Public Function CountCharacter(ByVal FullString As String, ByVal Character As String) As Integer
 
 

@@ -98,7 +98,23 @@ Public Class ftRoboRemote
         Return retval
     End Function
 
+    Public Enum TXTInputSettings As Short
+        Ai = TXT.C_DIGITAL
+    End Enum
+
+    Public Enum TXTInputDigitScales As Short
+        mm1 = TXT.C_ANALOG
+    End Enum
+
+    Public Enum TXTInputVoltageRanges As Short
+        v10 = TXT.C_VOLTAGE
+    End Enum
+
     Class TXT
+        Public Enum TXTInputSwitchType As Short
+            Resistor = C_RESISTOR
+        End Enum
+
         Public Const C_OUTPUT As Short = 0
         Public Const C_MOTOR As Short = 1
         Public Const C_VOLTAGE As Short = 0
