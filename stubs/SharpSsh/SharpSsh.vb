@@ -28,7 +28,8 @@ Public Class SshShell
         AddHandler Shell.DataReceived, AddressOf Receive
     End Sub
 
-    Private Sub Receive(sender As Object, e As Common.ShellDataEventArgs)
+    ''' <summary>Takes what the shell has sent; also called by Expect for what came before the handler.</summary>
+    Private Sub Receive(sender As Object, e As EventArgs)
         SyncLock Received
             Dim count As Integer = Shell.Read(Buffer, 0, Buffer.Length)
             Do While count > 0
@@ -36,9 +37,9 @@ Public Class SshShell
                 Decoder.GetChars(Buffer, 0, count, chars, 0)
                 Received.Append(chars)
                 If ToConsole Then Console.Write(chars)
+                LastArrival = DateTime.Now
                 count = Shell.Read(Buffer, 0, Buffer.Length)
             Loop
-            LastArrival = DateTime.Now
         End SyncLock
     End Sub
 
@@ -58,6 +59,7 @@ Public Class SshShell
     Public Function Expect(pattern As String) As String
         Dim deadline As DateTime = DateTime.Now.AddSeconds(TimeoutSeconds)
         Do
+            Receive(Me, EventArgs.Empty)
             SyncLock Received
                 Dim text As String = Received.ToString()
                 If text.Contains(pattern) AndAlso (DateTime.Now - LastArrival).TotalMilliseconds >= QuietMilliseconds Then
