@@ -10,7 +10,7 @@ Imports System.Threading
 Friend Module Ui
     Friend Const TxtHome As String = "/home/ROBOPro"
     Private ReadOnly Program As New Lazy(Of Form)(AddressOf StartProgram)
-    ''' <summary>The status bar and title right after the start.</summary>
+    ''' <summary>The status bar's connection and operation texts and the File menu's text right after the start.</summary>
     Friend StartStatus As String()
 
     Friend ReadOnly Property Forms As Global.ftPhotometer.My.MyProject.MyForms
