@@ -33,10 +33,11 @@ echo 'import sys; del sys.__interactivehook__' > "$home/.pythonstartup"
 chown -R ROBOPro: "$home" /opt/knobloch/ftrobopy
 mkdir -p /run/sshd
 ssh-keygen -A >/dev/null
-pgrep -x sshd >/dev/null || /usr/sbin/sshd
+(exec 3<>/dev/tcp/127.0.0.1/22) 2>/dev/null || /usr/sbin/sshd
 
 # Printer
-pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
-for i in $(seq 50); do lpstat -r >/dev/null 2>&1 && break; sleep 0.2; done
+running() { lpstat -r 2>/dev/null | grep -q 'is running'; }
+running || { rm -f /run/cups/cupsd.pid; /usr/sbin/cupsd; }
+for i in $(seq 50); do running && break; sleep 0.2; done
 lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
 lpadmin -d PDF
