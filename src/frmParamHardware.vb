@@ -385,9 +385,6 @@ HardError:
             frmParent.tmrJobWorker.Enabled = False
             Threading.Thread.Sleep(500)
 
-            ' close the sM firmware
-            strResult = ftRoboRemote.CloseTXT(1)
-
             ' update statusbar       
             frmParent.ToolStripStatusLabel1.Text = LanguagePack.Item(28)
 
@@ -411,6 +408,9 @@ HardError:
             cmdManCarrierRight.CheckState = 0
             cmdManLaser.CheckState = 0
             cmdManOperationIndicator.CheckState = 0
+
+            ' close the sM firmware
+            strResult = ftRoboRemote.CloseTXT(1)
 
         End If
 
