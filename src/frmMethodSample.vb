@@ -297,6 +297,13 @@ Public Class frmMethodSample
 
     Private Sub txtResultFunction_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResultFunction.TextChanged
         DataChangeOnPage_frmMethodSample_Method = True
+        ' A function of the form "C=<slope>*T+<intercept>", fitted or typed, is the one the samples
+        ' use.
+        Dim Terms() As String = Split(Mid(txtResultFunction.Text, 3), "*T+")
+        If Microsoft.VisualBasic.Left(txtResultFunction.Text, 2) = "C=" AndAlso UBound(Terms) = 1 AndAlso IsNumeric(Terms(0)) AndAlso IsNumeric(Terms(1)) Then
+            RegressionResultFormulaM = CDbl(Terms(0))
+            RegressionResultFormulaB = CDbl(Terms(1))
+        End If
         EnableUseForSample()
     End Sub
 
@@ -413,8 +420,10 @@ Public Class frmMethodSample
                     txtUnitConcentration.Text = Microsoft.VisualBasic.Right(inputZeile, Len(inputZeile) - 19)
                 End If
 
+                ' The name is the file's base name, as SaveMethodSettings writes it, so a sample
+                ' saved with it finds this file again even if the file was renamed.
                 If Microsoft.VisualBasic.Left(inputZeile, 12) = "METHOD_NAME=" Then
-                    txtMethodName.Text = Microsoft.VisualBasic.Right(inputZeile, Len(inputZeile) - 12)
+                    txtMethodName.Text = System.IO.Path.GetFileNameWithoutExtension(FileName)
                 End If
 
 
@@ -700,8 +709,9 @@ Public Class frmMethodSample
                     If PositionChangeAfterCalibration > 5 Then
                         SamplePostionCalibration()
                     End If
-                    ' Val reads only a leading number, so a reply without one is stored as 0.
-                    Transmission = Val(DoMeasure(LanguagePack.Item(120)))
+                    ' The reply is read in the current culture, as the calibration readings are;
+                    ' a reply that is no number is stored as 0.
+                    Double.TryParse(DoMeasure(LanguagePack.Item(120)), Transmission)
 
                     dgvSampleMeasuring.Rows(currentMouseOverRow).Cells("Transmission2").Value = Transmission
                     Concentration = RegressionResultFormulaM * Transmission + RegressionResultFormulaB
@@ -855,9 +865,9 @@ Public Class frmMethodSample
 
         frmParent.ToolStripStatusLabel1.Text = ""
 
-        ' The timeout is 1 millisecond. A host that does not answer in time is reported
-        ' unreachable, and no connection is tried.
-        If My.Computer.Network.Ping(ActiveIP, 1) Then
+        ' The timeout is 1 second. A host that does not answer in time is reported unreachable,
+        ' and no connection is tried.
+        If My.Computer.Network.Ping(ActiveIP, 1000) Then
             Answer = ConnectTXT(1, ActiveIP)
             ActiveHostName = RemoteHostname(1)
 
@@ -920,10 +930,10 @@ ErrorHandling:
         ChartMethodSample.ChartAreas("crtAreaMethodSample").AxisX.LabelStyle.Format = "#."
 
         For iRow = 1 To dgvSampleMeasuring.Rows.Count - 1
-            ' Val turns empty or non-numeric cells into 0, so every data row is plotted. The
-            ' method chart instead skips incomplete rows.
-            Concentration = Val(dgvSampleMeasuring.Rows(iRow - 1).Cells("Concentration2").Value)
-            Transmission = Val(dgvSampleMeasuring.Rows(iRow - 1).Cells("Transmission2").Value)
+            ' Empty or non-numeric cells count as 0, so every data row is plotted. The method
+            ' chart instead skips incomplete rows. Numbers are read in the current culture.
+            Concentration = If(IsNumeric(dgvSampleMeasuring.Rows(iRow - 1).Cells("Concentration2").Value), CSng(dgvSampleMeasuring.Rows(iRow - 1).Cells("Concentration2").Value), 0)
+            Transmission = If(IsNumeric(dgvSampleMeasuring.Rows(iRow - 1).Cells("Transmission2").Value), CSng(dgvSampleMeasuring.Rows(iRow - 1).Cells("Transmission2").Value), 0)
             Transmission = Math.Round(Transmission, 1)
             ChartMethodSample.Series.Item(2).Points.AddXY(Transmission, Concentration)
         Next iRow

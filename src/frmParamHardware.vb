@@ -304,7 +304,7 @@ Public Class frmParamHardware
                 frmParent.ToolStripProgressBar1.Value = frmParent.ToolStripProgressBar1.Value + 1
                 ' ping a device
                 If Len(line) > 0 Then
-                    RC = My.Computer.Network.Ping(line, 1)
+                    RC = My.Computer.Network.Ping(line, 1000)
                     ' if active add to drop down list of devices
                     If RC = True Then
                         cboDevices.Items.Add(line)
@@ -337,7 +337,7 @@ Public Class frmParamHardware
         Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
         ' ping if device respond to your query
-        RC = My.Computer.Network.Ping(cboDevices.Text, 1)
+        RC = My.Computer.Network.Ping(cboDevices.Text, 1000)
         If RC = True Then
             ' open the DLL with the processload classes, and open connection with the SCM firmware
             strResult = ftRoboRemote.ConnectTXT(1, cboDevices.Text)

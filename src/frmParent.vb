@@ -288,6 +288,16 @@ Public Class frmParent
                 End If
             End If
         End If
+        If frmMethodSample.DataChangeOnPage_frmMethodSample_Sample Then
+            Response = MsgBox(LanguagePack.Item(121), MsgBoxStyle.Question + MsgBoxStyle.YesNo, LanguagePack.Item(122))
+            If Response = vbYes Then
+                If frmMethodSample.NewPage_frmMethodSample_Sample Then
+                    SaveAsSampleMenuItem.PerformClick()
+                Else
+                    SaveSampleMenuItem.PerformClick()
+                End If
+            End If
+        End If
         '
         End
 
@@ -691,6 +701,7 @@ Public Class frmParent
             ' The 795 x 456 pixel bitmap is scaled into 180 x 103 mm, which keeps about the same
             ' aspect ratio (1.74 vs 1.75).
             myGraphics.DrawImage(bmp, myx, myy, 180, 103)
+            bmp.Dispose()
 
             PrinterPageNumber = 2
         ElseIf PrinterPageNumber = 2 Then

@@ -29,17 +29,20 @@ Public Class ftRoboRemote
 
     Public Shared Function transferPicture(ByVal ComputerNo As Int16, ByVal ComputerIP As String, ByVal targetPath As String) As String
         Dim retval As String = "transferPicture error"
-        If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+        If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
         sftp(ComputerNo) = New Sftp(ComputerIP, "ROBOPro", "ROBOPro")
         System.Threading.Thread.Sleep(100)
         sftp(ComputerNo).Connect()
         System.Threading.Thread.Sleep(100)
         ' Copies the image written by getCameraFrame, so getCameraFrame must have succeeded first.
-        sftp(ComputerNo).Get("/opt/knobloch/ftrobopy/PICTURES/txtimg.jpg", targetPath)
-        System.Threading.Thread.Sleep(100)
-        sftp(ComputerNo).Close()
-        ' Exceptions from Connect or Get propagate to the caller. The OK string is returned only
-        ' when all steps ran.
+        Try
+            sftp(ComputerNo).Get("/opt/knobloch/ftrobopy/PICTURES/txtimg.jpg", targetPath)
+            System.Threading.Thread.Sleep(100)
+        Finally
+            sftp(ComputerNo).Close()
+        End Try
+        ' Exceptions from Connect or Get propagate to the caller; after a failed Get the session
+        ' is closed first. The OK string is returned only when all steps ran.
         Return "transferPicture OK"
    End Function
 
@@ -49,7 +52,7 @@ Public Class ftRoboRemote
         Dim iMax As Int16
         Dim retval As String = "ConnectTXT error"
 
-        If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+        If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
         ssh(ComputerNo) = New SshShell(ComputerIP, "ROBOPro", "ROBOPro")
         ssh(ComputerNo).Connect() 'Connect SSH
         System.Threading.Thread.Sleep(1000)
@@ -77,6 +80,7 @@ Public Class ftRoboRemote
         Startup = ssh(ComputerNo).Expect(">>>")
         ' The TXT object is created with the same address used for the SSH session.
         ssh(ComputerNo).WriteLine("txt = ftrobopy.ftTXT('" + ComputerIP + "', 65000)")
+        Startup = ssh(ComputerNo).Expect(">>>")
         ssh(ComputerNo).WriteLine("txt.startOnline()")
         System.Threading.Thread.Sleep(1000)
         Startup = ssh(ComputerNo).Expect(">>>")
@@ -86,7 +90,7 @@ Public Class ftRoboRemote
     Public Shared Function CloseTXT(ByVal ComputerNo As Int16) As String
         Dim Startup
         Dim retval As String = "CloseTXT error"
-        If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+        If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
         ' The device is taken offline before the SSH session is closed, while the Python session
         ' can still receive commands.
         ssh(ComputerNo).WriteLine("txt.stopOnline()")
@@ -127,7 +131,7 @@ Public Class ftRoboRemote
         Public Shared Function startCameraOnline(ByVal ComputerNo As Int16) As String
             Dim Startup
             Dim retval As String = "startCameraOnline error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.startCameraOnline()")
             System.Threading.Thread.Sleep(100)
             ' Each command is followed by an Expect on the prompt. This consumes the reply so the
@@ -141,7 +145,7 @@ Public Class ftRoboRemote
             Dim i As Integer
             Dim Startup
             Dim retval As String = "getCameraFrame error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' Up to five attempts of about two seconds each. Setting i to 5 makes Next step it to
             ' 6 and end the loop.
             For i = 1 To 5
@@ -164,7 +168,7 @@ Public Class ftRoboRemote
         Public Shared Function stopCameraOnline(ByVal ComputerNo As Int16) As String
             Dim Startup
             Dim retval As String = "stopCameraOnline error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.stopCameraOnline()")
             System.Threading.Thread.Sleep(1000)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -234,7 +238,7 @@ Public Class ftRoboRemote
             Dim j As Int16
             Dim Startup
             Dim retval As String = "getCurrentIr error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.getCurrentIr()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -440,7 +444,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "setMotorSyncMaster error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If slaveMotorID < 1 Then slaveMotorID = 1
             If slaveMotorID > 4 Then slaveMotorID = 4
             If masterMotorID < 0 Then masterMotorID = 0
@@ -461,7 +465,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "incrMotorCmdId error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If motor < 1 Then motor = 1
             If motor > 4 Then motor = 4
             motor = motor - 1 ' das ist ein bug in der lib ftrobopy.py
@@ -477,7 +481,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "setMotorDistance error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If motor < 1 Then motor = 1
             If motor > 4 Then motor = 4
             If encoderSteps < 0 Then encoderSteps = 0
@@ -498,7 +502,7 @@ Public Class ftRoboRemote
             Dim j As Int16
             Dim Startup
             Dim retval As String = "getHost error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.getHost()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -516,7 +520,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "incrCounterCmdId error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If InputID < 1 Then InputID = 1
             If InputID > 4 Then InputID = 4
             InputID = InputID - 1 ' das ist ein bug in der lib ftrobopy.py
@@ -543,7 +547,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "getCurrentCounterValue error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If InputID < 0 Then InputID = 0
             If InputID > 4 Then InputID = 4
 
@@ -556,9 +560,9 @@ Public Class ftRoboRemote
             End If
             ssh(ComputerNo).WriteLine(CMD)
             System.Threading.Thread.Sleep(100)
-            ' Waits for the echoed command name rather than the prompt, so the parsing below
-            ' depends on the reply and ">>>" already being in the returned text.
-            Startup = ssh(ComputerNo).Expect("getCurrentCounterValue")
+            ' Waits for the prompt, so the reply and ">>>" are in the returned text for the parsing
+            ' below.
+            Startup = ssh(ComputerNo).Expect(">>>")
             Dim i As Int16
             Dim j As Int16
 
@@ -604,7 +608,7 @@ Public Class ftRoboRemote
         Public Shared Function setSoundRepeat(ByVal ComputerNo As Int16, ByVal repeat As Int16) As String
             Dim Startup As String
             Dim retval As String = "setSoundRepeat error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' The value is sent without range clamping, unlike the motor and output functions.
             ssh(ComputerNo).WriteLine("txt.setSoundRepeat(" & repeat & ")")
             System.Threading.Thread.Sleep(100)
@@ -616,7 +620,7 @@ Public Class ftRoboRemote
         Public Shared Function setSoundIndex(ByVal ComputerNo As Int16, ByVal SoundNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "setSoundIndex error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' The sound number is sent without range clamping.
             ssh(ComputerNo).WriteLine("txt.setSoundIndex(" & SoundNo & ")")
             System.Threading.Thread.Sleep(100)
@@ -645,7 +649,7 @@ Public Class ftRoboRemote
             Dim CMD As String
             Dim Startup As String
             Dim retval As String = "getCurrentInput error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If InputID < 0 Then InputID = 0
             If InputID > 8 Then InputID = 8
 
@@ -659,7 +663,7 @@ Public Class ftRoboRemote
             End If
             ssh(ComputerNo).WriteLine(CMD)
             System.Threading.Thread.Sleep(100)
-            Startup = ssh(ComputerNo).Expect("getCurrentInput")
+            Startup = ssh(ComputerNo).Expect(">>>")
             Dim i As Int16
             Dim j As Int16
 
@@ -713,7 +717,7 @@ Public Class ftRoboRemote
         Public Shared Function stopAll(ByVal ComputerNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "stopAll error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.StopAll()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -724,7 +728,7 @@ Public Class ftRoboRemote
         Public Shared Function incrSoundCmdId(ByVal ComputerNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "incrSoundCmdId error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.incrSoundCmdId()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -737,7 +741,7 @@ Public Class ftRoboRemote
             Dim i As Int16
             Dim j As Int16
             Dim retval As String = "getFirmwareVersion error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.getFirmwareVersion()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -755,7 +759,7 @@ Public Class ftRoboRemote
             Dim i As Int16
             Dim j As Int16
             Dim retval As String = "getVersionNumber error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("print(hex(txt.getVersionNumber()))")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -775,7 +779,7 @@ Public Class ftRoboRemote
             Dim i As Int16
             Dim j As Int16
             Dim retval As String = "getDevicename error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.getDevicename()")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -792,7 +796,7 @@ Public Class ftRoboRemote
         Public Shared Function queryStatus(ByVal ComputerNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "queryStatus error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' The status is only stored in the Python variables name and version on the device.
             ' Nothing is read back.
             ssh(ComputerNo).WriteLine("name, version = txt.queryStatus()")
@@ -805,7 +809,7 @@ Public Class ftRoboRemote
         Public Shared Function M(ByVal ComputerNo As Int16, ByVal Motor1 As Int16, ByVal Motor2 As Int16, ByVal Motor3 As Int16, ByVal Motor4 As Int16) As String
             Dim Startup As String
             Dim retval As String = "DefineM error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' Defines the Python list M that setConfig reads, so M must run before setConfig.
             ssh(ComputerNo).WriteLine("M = [" & Motor1 & ", " & Motor2 & ", " & Motor3 & ", " & Motor4 & "]")
             System.Threading.Thread.Sleep(100)
@@ -825,7 +829,7 @@ Public Class ftRoboRemote
             ByVal Input8Type As Int16, ByVal Input8Mode As Int16) As String
             Dim Startup As String
             Dim retval As String = "DefineI error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("I = [(" & Input1Type & ", " & Input1Mode & "),(" & Input2Type & ", " & Input2Mode & "),(" & Input3Type & ", " & Input3Mode & "),(" & Input4Type & ", " & Input4Mode & "),(" & Input5Type & ", " & Input5Mode & "),(" & Input6Type & ", " & Input6Mode & "),(" & Input7Type & ", " & Input7Mode & "),(" & Input8Type & ", " & Input8Mode & ")]")
             System.Threading.Thread.Sleep(100)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -836,7 +840,7 @@ Public Class ftRoboRemote
         Public Shared Function setConfig(ByVal ComputerNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "setConfig error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("txt.setConfig(M, I)")
             System.Threading.Thread.Sleep(200)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -848,7 +852,7 @@ Public Class ftRoboRemote
         Public Shared Function updateConfig(ByVal ComputerNo As Int16) As String
             Dim Startup As String
             Dim retval As String = "updateConfig error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ' Separate from setConfig; presumably applies the configuration already set.
             ssh(ComputerNo).WriteLine("txt.updateConfig()")
             System.Threading.Thread.Sleep(200)
@@ -861,7 +865,7 @@ Public Class ftRoboRemote
         Public Shared Function setPwm(ByVal ComputerNo As Int16, ByVal Out As Int16, ByVal Value As Int16) As String
             Dim Startup As String
             Dim retval As String = "setPwm error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If Out < 1 Then Out = 1
             If Out > 8 Then Out = 8
             If Value < 0 Then Value = 0
@@ -879,7 +883,7 @@ Public Class ftRoboRemote
         Public Shared Function setPwmRamp(ByVal ComputerNo As Int16, ByVal Out As Int16, ByVal ValueBegin As Int16, ByVal ValueEnd As Int16, ByVal Duration As Int16) As String
             Dim Startup As String
             Dim retval As String = "setPwmRamp error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             If Out < 1 Then Out = 1
             If Out > 8 Then Out = 8
             Out = Out - 1 '<<< BUG !!!! in der Bibliothek
@@ -893,6 +897,8 @@ Public Class ftRoboRemote
             Dim TimeSteps As Int16
             ' Duration is in seconds, clamped to 0–60, and split into 100 ms steps.
             TimeSteps = Duration * 10
+            ' A zero duration jumps in one step.
+            If TimeSteps = 0 Then TimeSteps = 1
             Dim ValueStep As Int16
             ' One step per 100 ms of duration. Example: 0 to 512 over 5 s gives 50 time steps and
             ' a step of Int(10.24) = 10, so 0, 10, …, 510 are sent. Going down, 512 to 0 gives
@@ -922,7 +928,7 @@ Public Class ftRoboRemote
             Dim i As Int16
             Dim j As Int16
             Dim retval As String = "error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("print(txt.isOnline())")
             System.Threading.Thread.Sleep(200)
             Startup = ssh(ComputerNo).Expect(">>>")
@@ -947,12 +953,12 @@ Public Class ftRoboRemote
             Dim i As Int16
             Dim j As Int16
             Dim retval As String = "error"
-            If (ComputerNo < 1) And (ComputerNo > MaxConnect) Then Return retval
+            If (ComputerNo < 1) Or (ComputerNo > MaxConnect) Then Return retval
             ssh(ComputerNo).WriteLine("ftrobopy.version()")
             System.Threading.Thread.Sleep(100)
             ' The echoed command contains no quote, so the first quote comes from the reply. The
-            ' result is the text between the first two quotes.
-            Startup = ssh(ComputerNo).Expect("'")
+            ' result is the text between the first two quotes, both in by the prompt.
+            Startup = ssh(ComputerNo).Expect(">>>")
             i = InStr(Startup, "'")
             j = InStr(i + 1, Startup, "'")
             Return Mid(Startup, i + 1, j - i - 1)

@@ -130,7 +130,7 @@ Public Class OfflineJobTests
                   m.txtDescriptionSample.Text = "river water"
                   TypeCell(m.dgvSampleMeasuring, 0, "Info2", "first")
                   TypeCell(m.dgvSampleMeasuring, 0, "Concentration2", "11")
-                  TypeCell(m.dgvSampleMeasuring, 0, "Transmission2", "3")
+                  TypeCell(m.dgvSampleMeasuring, 0, "Transmission2", "2,5")
                   m.txtResultSampleValue.Text = "11"
                   Forms.frmParent.SaveAsSampleMenuItem.PerformClick()
               End Sub, sample)
@@ -141,15 +141,32 @@ Public Class OfflineJobTests
     <Fact>
     Public Sub SampleSavedAsSmpOpensAgainWithItsMethod()
         Dim sample As String = SaveSample("UnitTestSampleMethod")
-        Ui.Do(Sub() Forms.frmParent.OpenSampleMenuItem.PerformClick(), sample)
+        ' A reading with a decimal comma, opened on a machine that writes decimal commas.
+        InCulture("de-DE", Sub()
+                               Ui.Do(Sub() Forms.frmParent.OpenSampleMenuItem.PerformClick(), sample)
+                               Ui.Do(Sub()
+                                         Dim m As frmMethodSample = Forms.frmMethodSample
+                                         Assert.Equal({"UnitTestSample", "river water", "11"}, {m.txtSampleName.Text, m.txtDescriptionSample.Text.Trim(), m.txtResultSampleValue.Text})
+                                         Assert.Equal({"first", "11", "2,5"}, {m.dgvSampleMeasuring.Rows(0).Cells("Info2").Value, m.dgvSampleMeasuring.Rows(0).Cells("Concentration2").Value, m.dgvSampleMeasuring.Rows(0).Cells("Transmission2").Value})
+                                         Assert.Equal("UnitTestSampleMethod", m.txtMethodName.Text)
+                                         Assert.StartsWith("C=2", m.txtResultFunction.Text)
+                                         Assert.Equal({2.5}, m.ChartMethodSample.Series(2).Points.Select(Function(p) p.XValue))
+                                     End Sub)
+                           End Sub)
+        CloseChildForms()
+
+        ' A sample measured with a method whose file was renamed finds that file again.
+        Dim renamed As String = MethodFile("UnitTestRenamedMethod")
+        File.Move(Path.GetFullPath(Path.Combine(ActiveStdPathMethods, "UnitTestSampleMethod.mtd")), renamed)
+        File.Delete(sample)
+        Ui.Do(Sub() Forms.frmParent.OpenMenuItem.PerformClick(), renamed)
         Ui.Do(Sub()
-                  Dim m As frmMethodSample = Forms.frmMethodSample
-                  Assert.Equal({"UnitTestSample", "river water", "11"}, {m.txtSampleName.Text, m.txtDescriptionSample.Text.Trim(), m.txtResultSampleValue.Text})
-                  Assert.Equal({"first", "11", "3"}, {m.dgvSampleMeasuring.Rows(0).Cells("Info2").Value, m.dgvSampleMeasuring.Rows(0).Cells("Concentration2").Value, m.dgvSampleMeasuring.Rows(0).Cells("Transmission2").Value})
-                  Assert.Equal("UnitTestSampleMethod", m.txtMethodName.Text)
-                  Assert.StartsWith("C=2", m.txtResultFunction.Text)
-                  Assert.Equal(1, m.ChartMethodSample.Series(2).Points.Count)
-              End Sub)
+                  Forms.frmMethodSample.cmdSwichMode.PerformClick()
+                  Forms.frmParent.SaveAsSampleMenuItem.PerformClick()
+              End Sub, sample)
+        CloseChildForms()
+        Assert.Equal({"Open Sample"}, Ui.Do(Sub() Forms.frmParent.OpenSampleMenuItem.PerformClick(), sample))
+        Assert.Equal("UnitTestRenamedMethod", Ask(Function() Forms.frmMethodSample.txtMethodName.Text))
     End Sub
 
     <Fact>

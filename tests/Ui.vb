@@ -118,6 +118,17 @@ Friend Module Ui
         Throw New InvalidOperationException("no button " & answer)
     End Sub
 
+    ''' <summary>Runs steps as on a machine set to the culture name: the culture flows with each step into the UI thread.</summary>
+    Friend Sub InCulture(name As String, steps As Action)
+        Dim original As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(name)
+        Try
+            steps()
+        Finally
+            Thread.CurrentThread.CurrentCulture = original
+        End Try
+    End Sub
+
     ''' <summary>Types text into a grid cell and leaves it, as a user does.</summary>
     Friend Sub TypeCell(grid As DataGridView, row As Integer, column As String, text As String)
         grid.CurrentCell = grid.Rows(row).Cells(column)
