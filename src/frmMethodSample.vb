@@ -663,15 +663,14 @@ Public Class frmMethodSample
     End Sub
 
     Private Sub dgvSampleMeasuring_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvSampleMeasuring.Click
-        ' Despite the names, these values come from CurrentCell, the cell the click made current.
-        Dim currentMouseOverRow As Integer = dgvSampleMeasuring.CurrentCell.RowIndex
-        Dim currentMouseOverColumn As Integer = dgvSampleMeasuring.CurrentCell.ColumnIndex
+        Dim currentRow As Integer = dgvSampleMeasuring.CurrentCell.RowIndex
+        Dim currentColumn As Integer = dgvSampleMeasuring.CurrentCell.ColumnIndex
         Dim Transmission As Double
         Dim Concentration As Double
 
         dgvSampleMeasuring.ClearSelection()
 
-        If dgvSampleMeasuring.Columns(currentMouseOverColumn).Name = "Measure2" Then
+        If dgvSampleMeasuring.Columns(currentColumn).Name = "Measure2" Then
 
             ' ConnectRobo changes ActiveHostName only on success. After a failed connect the
             ' second check still sees OFFLINE, and nothing is measured.
@@ -713,14 +712,14 @@ Public Class frmMethodSample
                     ' a reply that is no number is stored as 0.
                     Double.TryParse(DoMeasure(LanguagePack.Item(120)), Transmission)
 
-                    dgvSampleMeasuring.Rows(currentMouseOverRow).Cells("Transmission2").Value = Transmission
+                    dgvSampleMeasuring.Rows(currentRow).Cells("Transmission2").Value = Transmission
                     Concentration = RegressionResultFormulaM * Transmission + RegressionResultFormulaB
-                    dgvSampleMeasuring.Rows(currentMouseOverRow).Cells("Concentration2").Value = Concentration
+                    dgvSampleMeasuring.Rows(currentRow).Cells("Concentration2").Value = Concentration
 
                     ' This moves the current cell off the button column onto the new reading.
-                    currentMouseOverColumn = dgvSampleMeasuring.Columns.Item("Transmission2").Index
-                    dgvSampleMeasuring.CurrentCell = dgvSampleMeasuring(currentMouseOverColumn, currentMouseOverRow)
-                    dgvSampleMeasuring.Rows(currentMouseOverRow).Cells("Transmission2").Selected = True
+                    currentColumn = dgvSampleMeasuring.Columns.Item("Transmission2").Index
+                    dgvSampleMeasuring.CurrentCell = dgvSampleMeasuring(currentColumn, currentRow)
+                    dgvSampleMeasuring.Rows(currentRow).Cells("Transmission2").Selected = True
                     ChartAddSamplePoints()
                     txtResultSampleValue.Text = CalculateConcAverage()
                     PositionChangeAfterCalibration = PositionChangeAfterCalibration + 1
@@ -733,12 +732,12 @@ Public Class frmMethodSample
     End Sub
 
     Private Sub dgvMethodMeasuring_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvMethodMeasuring.Click
-        Dim currentMouseOverRow As Integer = dgvMethodMeasuring.CurrentCell.RowIndex
-        Dim currentMouseOverColumn As Integer = dgvMethodMeasuring.CurrentCell.ColumnIndex
+        Dim currentRow As Integer = dgvMethodMeasuring.CurrentCell.RowIndex
+        Dim currentColumn As Integer = dgvMethodMeasuring.CurrentCell.ColumnIndex
 
         dgvMethodMeasuring.ClearSelection()
 
-        If dgvMethodMeasuring.Columns(currentMouseOverColumn).Name = "Measure" Then
+        If dgvMethodMeasuring.Columns(currentColumn).Name = "Measure" Then
 
             If ActiveHostName = "OFFLINE" Then
                 ConnectRobo()
@@ -772,11 +771,11 @@ Public Class frmMethodSample
                     ' Unlike the sample grid, this stores the raw reply text. Setting the value
                     ' from code raises CellValueChanged but not CellEndEdit, so the regression is
                     ' recomputed explicitly below.
-                    dgvMethodMeasuring.Rows(currentMouseOverRow).Cells("Transmission").Value = DoMeasure(LanguagePack.Item(104))
+                    dgvMethodMeasuring.Rows(currentRow).Cells("Transmission").Value = DoMeasure(LanguagePack.Item(104))
 
-                    currentMouseOverColumn = dgvMethodMeasuring.Columns.Item("Transmission").Index
-                    dgvMethodMeasuring.CurrentCell = dgvMethodMeasuring(currentMouseOverColumn, currentMouseOverRow)
-                    dgvMethodMeasuring.Rows(currentMouseOverRow).Cells("Transmission").Selected = True
+                    currentColumn = dgvMethodMeasuring.Columns.Item("Transmission").Index
+                    dgvMethodMeasuring.CurrentCell = dgvMethodMeasuring(currentColumn, currentRow)
+                    dgvMethodMeasuring.Rows(currentRow).Cells("Transmission").Selected = True
 
                     PositionChangeAfterCalibration = PositionChangeAfterCalibration + 1
                     ChartAddMethodPoints()

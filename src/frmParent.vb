@@ -219,17 +219,17 @@ Public Class frmParent
     Private Sub SaveAsMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsMenuItem.Click
         Application.DoEvents()
         Dim FILE_NAME As String
-        Dim OpenFileDialog1 As New SaveFileDialog
+        Dim SaveFileDialog1 As New SaveFileDialog
 
-        OpenFileDialog1.InitialDirectory = ActiveStdPathMethods
-        OpenFileDialog1.Title = LanguagePack.Item(36)
-        OpenFileDialog1.DefaultExt = "mtd"
-        OpenFileDialog1.Filter = LanguagePack.Item(33)
+        SaveFileDialog1.InitialDirectory = ActiveStdPathMethods
+        SaveFileDialog1.Title = LanguagePack.Item(36)
+        SaveFileDialog1.DefaultExt = "mtd"
+        SaveFileDialog1.Filter = LanguagePack.Item(33)
         ' The dialog is prefilled with the current method name. The chosen name is copied back
         ' into txtMethodName before saving, so a later plain Save writes to the same name.
-        OpenFileDialog1.FileName = frmMethodSample.txtMethodName.Text
-        If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            FILE_NAME = OpenFileDialog1.FileName
+        SaveFileDialog1.FileName = frmMethodSample.txtMethodName.Text
+        If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            FILE_NAME = SaveFileDialog1.FileName
             SaveMenuItem.Enabled = True
             frmMethodSample.NewPage_frmMethodSample_Method = False
             frmMethodSample.txtMethodName.Text = System.IO.Path.GetFileNameWithoutExtension(FILE_NAME)
@@ -249,15 +249,15 @@ Public Class frmParent
     Private Sub SaveAsSampleMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaveAsSampleMenuItem.Click
         Application.DoEvents()
         Dim FILE_NAME As String
-        Dim OpenFileDialog1 As New SaveFileDialog
+        Dim SaveFileDialog1 As New SaveFileDialog
 
-        OpenFileDialog1.InitialDirectory = ActiveStdPathSamples
-        OpenFileDialog1.Title = LanguagePack.Item(37)
-        OpenFileDialog1.DefaultExt = "smp"
-        OpenFileDialog1.Filter = LanguagePack.Item(34)
-        OpenFileDialog1.FileName = frmMethodSample.txtSampleName.Text
-        If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            FILE_NAME = OpenFileDialog1.FileName
+        SaveFileDialog1.InitialDirectory = ActiveStdPathSamples
+        SaveFileDialog1.Title = LanguagePack.Item(37)
+        SaveFileDialog1.DefaultExt = "smp"
+        SaveFileDialog1.Filter = LanguagePack.Item(34)
+        SaveFileDialog1.FileName = frmMethodSample.txtSampleName.Text
+        If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            FILE_NAME = SaveFileDialog1.FileName
             SaveSampleMenuItem.Enabled = True
             frmMethodSample.NewPage_frmMethodSample_Sample = False
             frmMethodSample.txtSampleName.Text = System.IO.Path.GetFileNameWithoutExtension(FILE_NAME)

@@ -18,10 +18,10 @@ Public Class ftRoboRemote
     Public Shared Function checkPicture(ByVal checkPath As String) As String
         ' check Picture: exists and has >100 bytes size
         Dim retval As String = "checkPicture error"
-        Dim dummy As FileInfo = New FileInfo(checkPath)
+        Dim PictureFile As FileInfo = New FileInfo(checkPath)
         ' FileInfo.Length throws for a missing file, so only an existing file reaches the size
         ' check. The 100-byte floor rejects empty or cut-off copies.
-        If dummy.Length > 100 Then
+        If PictureFile.Length > 100 Then
             retval = "checkPicture OK"
         End If
         Return retval
