@@ -3,7 +3,7 @@ Module ftPhotometer
     Public Sub DefineRoboTxtSettings()
         Dim rvSetConfig As String
 
-        rvSetConfig = ftRoboRemote.TXT.M(1, 1, 0, 0, 0)
+        rvSetConfig = ftRoboRemote.TXT.M(1, ftRoboRemote.TXT.C_MOTOR, ftRoboRemote.TXT.C_OUTPUT, ftRoboRemote.TXT.C_OUTPUT, ftRoboRemote.TXT.C_OUTPUT)
         rvSetConfig = ftRoboRemote.TXT.I(1, 1, ftRoboRemote.TXTInputSettings.Ai, ftRoboRemote.TXT.TXTInputSwitchType.Resistor, ftRoboRemote.TXTInputDigitScales.mm1, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10, ftRoboRemote.TXTInputVoltageRanges.v10)
         rvSetConfig = ftRoboRemote.TXT.setConfig(1)
         rvSetConfig = ftRoboRemote.TXT.updateConfig(1)
