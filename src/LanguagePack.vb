@@ -25,7 +25,7 @@ Public Class LanguagePack
                 LanguageGrpName(Cnt) = FileLoop
                 ' Slot 0 keeps the count as text, so names fill from slot 1; it stays unset if no
                 ' file matches.
-                LanguageGrpName(0) = CStr(CInt(Cnt))
+                LanguageGrpName(0) = CStr(Cnt)
                 Cnt = Cnt + 1
             End If
         Next FileLoop

@@ -434,7 +434,6 @@ Public Class frmParent
             e.HasMorePages = True
             ' First page
 
-            myx = myx
             myy = 280
             ' The footer sits 280 mm from the top. The page total "/2" is fixed in the text.
             myGraphics.DrawString("ftPhotometer  " + Application.ProductVersion + "  **Freeware**  " + Application.CompanyName + "  " + GetAssemblyCopyright(), _

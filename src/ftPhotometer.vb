@@ -117,8 +117,8 @@ Module ftPhotometer
         frmParent.ToolStripProgressBar1.Value = 0
         MeasureDuration = Val(frmMethodSample.txtMeasureDuration.Text)
         ' Val turns non-numeric text into 0, which becomes 1 here. The 1..100 range keeps every
-        ' index within the 101-element arrays and keeps the divisor at 170 and 175 from being
-        ' zero.
+        ' index within the 101-element arrays and keeps the divisor of the two averages below
+        ' from being zero.
         If MeasureDuration < 1 Then MeasureDuration = 1
         If MeasureDuration > 100 Then MeasureDuration = 100
         frmParent.ToolStripStatusLabel1.Text = LanguagePack.Item(109)
@@ -169,7 +169,8 @@ Module ftPhotometer
 
         rvSetConfig = ftRoboRemote.TXT.setPwm(1, 3, 0)
 
-        ' This is the reverse of the move at 142–144, so the carrier ends where it started.
+        ' This is the reverse of the move between the two series, so the carrier ends where it
+        ' started.
         If frmMethodSample.rbtnMeasureSinglePos1.Checked Then Call GoPos2To1()
         If frmMethodSample.rbtnMeasureSinglePos2.Checked Then Call GoPos1To2()
         If frmMethodSample.rbtnMeasureDouble.Checked Then Call GoPos2To1()
